@@ -20,7 +20,7 @@ Public Class FormModelos
     End Sub
 
     ' Subroutine para carregar os modelos do arquivo
-    Private Sub CarregarModelos()
+    Friend Sub CarregarModelos()
         ' Verifica se o arquivo existe; se não, cria um exemplo básico
         If Not File.Exists(caminhoModelos) Then
             ' The default file uses the same [POS]/[NEG] layout that the reading loop below
