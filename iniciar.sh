@@ -4,9 +4,9 @@
 set -e
 cd "$(dirname "$0")"
 PORTA=${PORTA:-8085}
-APP=001_ConsultaIndisponibilidade/src/bin/Debug/net48
+APP=ConsultaIndisponibilidade/bin/Debug/net48
 dotnet build stubs/Stubs.vbproj -nologo -v q
-dotnet build 001_ConsultaIndisponibilidade/src/ConsultaIndisponibilidade.vbproj -nologo -v q
+dotnet build ConsultaIndisponibilidade/ConsultaIndisponibilidade.vbproj -nologo -v q
 sed -i -e "/name=\"UrlBaseCnib\"/{n;s#<value>.*</value>#<value>http://127.0.0.1:$PORTA/cnib/</value>#}" \
        -e "/name=\"UrlBasePix\"/{n;s#<value>.*</value>#<value>http://127.0.0.1:$PORTA/pix/</value>#}" \
        $APP/ConsultaIndisponibilidade.exe.config
