@@ -23,8 +23,8 @@ Partial Class FormControles
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         TextBoxClientID = New TextBox()
-        TextBoxCLientSecret = New TextBox()
-        TextBoxCPFusuario = New TextBox()
+        TextBoxClientSecret = New TextBox()
+        TextBoxCPFUsuario = New TextBox()
         Label1 = New Label()
         Label2 = New Label()
         Label3 = New Label()
@@ -38,19 +38,19 @@ Partial Class FormControles
         TextBoxClientID.Size = New Size(131, 23)
         TextBoxClientID.TabIndex = 0
         ' 
-        ' TextBoxCLientSecret
+        ' TextBoxClientSecret
         ' 
-        TextBoxCLientSecret.Location = New Point(83, 66)
-        TextBoxCLientSecret.Name = "TextBoxCLientSecret"
-        TextBoxCLientSecret.Size = New Size(337, 23)
-        TextBoxCLientSecret.TabIndex = 1
+        TextBoxClientSecret.Location = New Point(83, 66)
+        TextBoxClientSecret.Name = "TextBoxClientSecret"
+        TextBoxClientSecret.Size = New Size(337, 23)
+        TextBoxClientSecret.TabIndex = 1
         ' 
-        ' TextBoxCPFusuario
+        ' TextBoxCPFUsuario
         ' 
-        TextBoxCPFusuario.Location = New Point(83, 95)
-        TextBoxCPFusuario.Name = "TextBoxCPFusuario"
-        TextBoxCPFusuario.Size = New Size(131, 23)
-        TextBoxCPFusuario.TabIndex = 2
+        TextBoxCPFUsuario.Location = New Point(83, 95)
+        TextBoxCPFUsuario.Name = "TextBoxCPFUsuario"
+        TextBoxCPFUsuario.Size = New Size(131, 23)
+        TextBoxCPFUsuario.TabIndex = 2
         ' 
         ' Label1
         ' 
@@ -97,8 +97,8 @@ Partial Class FormControles
         Controls.Add(Label3)
         Controls.Add(Label2)
         Controls.Add(Label1)
-        Controls.Add(TextBoxCPFusuario)
-        Controls.Add(TextBoxCLientSecret)
+        Controls.Add(TextBoxCPFUsuario)
+        Controls.Add(TextBoxClientSecret)
         Controls.Add(TextBoxClientID)
         Name = "FormControles"
         Text = "Controles"
@@ -107,8 +107,8 @@ Partial Class FormControles
     End Sub
 
     Friend WithEvents TextBoxClientID As TextBox
-    Friend WithEvents TextBoxCLientSecret As TextBox
-    Friend WithEvents TextBoxCPFusuario As TextBox
+    Friend WithEvents TextBoxClientSecret As TextBox
+    Friend WithEvents TextBoxCPFUsuario As TextBox
     Friend WithEvents Label1 As Label
     Friend WithEvents Label2 As Label
     Friend WithEvents Label3 As Label

@@ -9,16 +9,16 @@ Public Class FormControles
         If regKey IsNot Nothing Then
             ' Salva o conteúdo das TextBoxes
             regKey.SetValue("ClientID", TextBoxClientID.Text)
-            regKey.SetValue("ClientSecret", TextBoxCLientSecret.Text)
-            regKey.SetValue("CPFUsuario", TextBoxCPFusuario.Text)
+            regKey.SetValue("ClientSecret", TextBoxClientSecret.Text)
+            regKey.SetValue("CPFUsuario", TextBoxCPFUsuario.Text)
             ' The registry writes come first, so if one throws, Form1's credentials stay
             ' unchanged.
             regKey.Close()
 
             ' Atualiza as variáveis no Form1
             Form1.CLIENT_ID = TextBoxClientID.Text
-            Form1.CLIENT_SECRET = TextBoxCLientSecret.Text
-            Form1.CPF_USUARIO = TextBoxCPFusuario.Text
+            Form1.CLIENT_SECRET = TextBoxClientSecret.Text
+            Form1.CPF_USUARIO = TextBoxCPFUsuario.Text
 
             MessageBox.Show("Dados salvos com sucesso!", "Sucesso", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
@@ -27,10 +27,7 @@ Public Class FormControles
         End If
     End Sub
 
-    ''' <summary>
-    ''' Despite its name, this handles this form's own Load event.
-    ''' </summary>
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormControles_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Opened read-only. The key is absent until the first save, so the boxes stay empty then.
         Dim regKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\AppIndisponibilidade", False)
         If regKey IsNot Nothing Then
@@ -39,10 +36,10 @@ Public Class FormControles
                 TextBoxClientID.Text = regKey.GetValue("ClientID").ToString()
             End If
             If regKey.GetValue("ClientSecret") IsNot Nothing Then
-                TextBoxCLientSecret.Text = regKey.GetValue("ClientSecret").ToString()
+                TextBoxClientSecret.Text = regKey.GetValue("ClientSecret").ToString()
             End If
             If regKey.GetValue("CPFUsuario") IsNot Nothing Then
-                TextBoxCPFusuario.Text = regKey.GetValue("CPFUsuario").ToString()
+                TextBoxCPFUsuario.Text = regKey.GetValue("CPFUsuario").ToString()
             End If
             regKey.Close()
 

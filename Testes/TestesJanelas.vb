@@ -15,8 +15,8 @@ Public Class TestesJanelas
         Dim controles As New FormControles
         controles.Show()
         controles.TextBoxClientID.Text = "cartorio-teste"
-        controles.TextBoxCLientSecret.Text = "segredo-teste"
-        controles.TextBoxCPFusuario.Text = "111.444.777-35"
+        controles.TextBoxClientSecret.Text = "segredo-teste"
+        controles.TextBoxCPFUsuario.Text = "111.444.777-35"
         Using mensagens As New FechaMensagens
             controles.ButtonSalvar.PerformClick()
             Assert.That(mensagens.Textos, Has.Some.Contains("Dados salvos com sucesso!"))
@@ -32,7 +32,7 @@ Public Class TestesJanelas
 
         Dim nova As New FormControles
         nova.Show()
-        Assert.That({nova.TextBoxClientID.Text, nova.TextBoxCLientSecret.Text, nova.TextBoxCPFusuario.Text},
+        Assert.That({nova.TextBoxClientID.Text, nova.TextBoxClientSecret.Text, nova.TextBoxCPFUsuario.Text},
                     [Is].EqualTo({"cartorio-teste", "segredo-teste", "111.444.777-35"}))
     End Sub
 
