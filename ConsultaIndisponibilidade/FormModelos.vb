@@ -37,8 +37,8 @@ Public Class FormModelos
 
         ' Lê o arquivo e carrega os blocos corretamente
         Dim linhas() As String = File.ReadAllLines(caminhoModelos)
-        Dim necPos As New StringBuilder()
-        Dim necNeg As New StringBuilder()
+        Dim textoPos As New StringBuilder()
+        Dim textoNeg As New StringBuilder()
         Dim lerPos As Boolean = False
         Dim lerNeg As Boolean = False
 
@@ -53,16 +53,16 @@ Public Class FormModelos
                 lerNeg = True
                 lerPos = False
             Else
-                If lerPos Then necPos.AppendLine(linha)
-                If lerNeg Then necNeg.AppendLine(linha)
+                If lerPos Then textoPos.AppendLine(linha)
+                If lerNeg Then textoNeg.AppendLine(linha)
             End If
         Next
 
         ' Preenchendo os campos com todo o texto sem truncar
-        TextBoxModeloPositivo.Text = necPos.ToString().Trim()
+        TextBoxModeloPositivo.Text = textoPos.ToString().Trim()
         ' Trim removes the newline AppendLine leaves at the end and the blank line before [NEG],
         ' so a save and reload gives the same text.
-        TextBoxModeloNegativo.Text = necNeg.ToString().Trim()
+        TextBoxModeloNegativo.Text = textoNeg.ToString().Trim()
     End Sub
 
     ' Ao carregar o formulário, carrega os modelos
