@@ -32,7 +32,7 @@ Partial Class FormPagamentoLicenca
         LabelContador = New Label()
         TimerContador = New System.Windows.Forms.Timer(components)
         ButtonCancelar = New Button()
-        Button1 = New Button()
+        ButtonCopiarCodigo = New Button()
         CType(PictureBoxQR, ComponentModel.ISupportInitialize).BeginInit()
         SuspendLayout()
         ' 
@@ -110,21 +110,21 @@ Partial Class FormPagamentoLicenca
         ButtonCancelar.Text = "Cancelar QRCODE"
         ButtonCancelar.UseVisualStyleBackColor = True
         ' 
-        ' Button1
+        ' ButtonCopiarCodigo
         ' 
-        Button1.Location = New Point(235, 12)
-        Button1.Name = "Button1"
-        Button1.Size = New Size(75, 45)
-        Button1.TabIndex = 7
-        Button1.Text = "Copiar Codigo QR"
-        Button1.UseVisualStyleBackColor = True
+        ButtonCopiarCodigo.Location = New Point(235, 12)
+        ButtonCopiarCodigo.Name = "ButtonCopiarCodigo"
+        ButtonCopiarCodigo.Size = New Size(75, 45)
+        ButtonCopiarCodigo.TabIndex = 7
+        ButtonCopiarCodigo.Text = "Copiar Codigo QR"
+        ButtonCopiarCodigo.UseVisualStyleBackColor = True
         ' 
         ' FormPagamentoLicenca
         ' 
         AutoScaleDimensions = New SizeF(7F, 15F)
         AutoScaleMode = AutoScaleMode.Font
         ClientSize = New Size(552, 270)
-        Controls.Add(Button1)
+        Controls.Add(ButtonCopiarCodigo)
         Controls.Add(ButtonCancelar)
         Controls.Add(LabelContador)
         Controls.Add(ButtonGerarPix)
@@ -148,5 +148,5 @@ Partial Class FormPagamentoLicenca
     Friend WithEvents LabelContador As Label
     Friend WithEvents TimerContador As System.Windows.Forms.Timer
     Friend WithEvents ButtonCancelar As Button
-    Friend WithEvents Button1 As Button
+    Friend WithEvents ButtonCopiarCodigo As Button
 End Class

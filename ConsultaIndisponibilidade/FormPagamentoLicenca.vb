@@ -99,7 +99,7 @@ Public Class FormPagamentoLicenca
         My.Settings.UltimoPixCopiaCola = String.Empty
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub ButtonCopiarCodigo_Click(sender As Object, e As EventArgs) Handles ButtonCopiarCodigo.Click
         Dim copiaECola = My.Settings.UltimoPixCopiaCola
 
         If Not String.IsNullOrEmpty(copiaECola) Then

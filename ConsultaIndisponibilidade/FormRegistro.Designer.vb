@@ -28,7 +28,7 @@ Partial Class FormRegistro
         ButtonRegistrar = New Button()
         Label2 = New Label()
         LabelNomePC = New Label()
-        Button1 = New Button()
+        ButtonPagarPix = New Button()
         SuspendLayout()
         ' 
         ' Label1
@@ -85,21 +85,21 @@ Partial Class FormRegistro
         LabelNomePC.TabIndex = 6
         LabelNomePC.Text = "----"
         ' 
-        ' Button1
+        ' ButtonPagarPix
         ' 
-        Button1.Location = New Point(336, 9)
-        Button1.Name = "Button1"
-        Button1.Size = New Size(99, 23)
-        Button1.TabIndex = 7
-        Button1.Text = "Pagar com Pix"
-        Button1.UseVisualStyleBackColor = True
+        ButtonPagarPix.Location = New Point(336, 9)
+        ButtonPagarPix.Name = "ButtonPagarPix"
+        ButtonPagarPix.Size = New Size(99, 23)
+        ButtonPagarPix.TabIndex = 7
+        ButtonPagarPix.Text = "Pagar com Pix"
+        ButtonPagarPix.UseVisualStyleBackColor = True
         ' 
         ' FormRegistro
         ' 
         AutoScaleDimensions = New SizeF(7F, 15F)
         AutoScaleMode = AutoScaleMode.Font
         ClientSize = New Size(447, 173)
-        Controls.Add(Button1)
+        Controls.Add(ButtonPagarPix)
         Controls.Add(LabelNomePC)
         Controls.Add(Label2)
         Controls.Add(ButtonRegistrar)
@@ -118,5 +118,5 @@ Partial Class FormRegistro
     Friend WithEvents ButtonRegistrar As Button
     Friend WithEvents Label2 As Label
     Friend WithEvents LabelNomePC As Label
-    Friend WithEvents Button1 As Button
+    Friend WithEvents ButtonPagarPix As Button
 End Class

@@ -88,7 +88,7 @@ Public Class FormRegistro
         End Try
     End Function
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub ButtonPagarPix_Click(sender As Object, e As EventArgs) Handles ButtonPagarPix.Click
         Dim f As New FormPagamentoLicenca
         f.Show()
     End Sub

@@ -12,7 +12,7 @@ Public Class TestesPix
     Private Function AbrirPagamento() As FormPagamentoLicenca
         Dim registro As New FormRegistro
         registro.Show()
-        registro.Button1.PerformClick()
+        registro.ButtonPagarPix.PerformClick()
         Return Application.OpenForms.OfType(Of FormPagamentoLicenca)().Single()
     End Function
 
