@@ -9,10 +9,6 @@ Module Module1
         ' Ignora o caminho do próprio executável (primeiro item)
         Dim args = Environment.GetCommandLineArgs().Skip(1).ToArray()
 
-
-        For i As Integer = 0 To args.Length - 1
-        Next
-
         If args.Length < 2 Then
             Console.WriteLine(" Parâmetros inválidos! Esperado: Atualizador.exe [zipPath] [appPath]")
             Thread.Sleep(5000)
